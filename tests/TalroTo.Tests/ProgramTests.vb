@@ -53,7 +53,7 @@ Public Class ProgramTests
         Forms.Uptime.Show()
         Assert.True(Forms.Form1.Timer1.Enabled)
         WaitFor(Function() Forms.Uptime.Label1.Text <> "")
-        Assert.Matches("^\d+:\d+:\d+$", Forms.Uptime.Label1.Text)
+        Assert.Equal("1:2:3", Forms.Uptime.Label1.Text)
         Forms.Uptime.Hide()
     End Sub
 
