@@ -127,6 +127,11 @@ Public Class ProgramTests
     End Sub
 
     <Fact>
+    Public Sub NetworkComputersListTheHostsInOrder()
+        Assert.Equal({"localhost", "alpha", "beta"}, Category(8))
+    End Sub
+
+    <Fact>
     Public Sub ProductKeyIsDecodedFromDigitalProductId()
         Dim id(163) As Byte
         id(52) = 25
