@@ -142,4 +142,39 @@ Public Class ProgramTests
             Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree("Software\TalroTo.Tests")
         End Try
     End Sub
+
+    ''' <summary>
+    ''' What the action hands to the browser, with BROWSER set to a script that writes its argument.
+    ''' </summary>
+    Private Function HandedOn(ByVal action As Action) As String
+        Dim handed As String = Path.Combine(Path.GetTempPath(), "talroto-handed")
+        File.WriteAllText(handed & ".sh", "printf '%s' ""$1"" > " & handed & ".tmp && mv " & handed & ".tmp " & handed & vbLf)
+        File.Delete(handed)
+        Environment.SetEnvironmentVariable("BROWSER", "sh " & handed & ".sh")
+        action()
+        WaitFor(Function() File.Exists(handed))
+        Return File.ReadAllText(handed)
+    End Function
+
+    <Fact>
+    Public Sub HelpMenuHandsItsLinksOn()
+        Assert.Equal("mailto:support@sysinfo.example?subject=TalroTo Feedback", HandedOn(AddressOf Forms.Form1.SendFeedbackToolStripMenuItem.PerformClick))
+        Assert.Equal("http://sysinfo.example", HandedOn(AddressOf Forms.Form1.OnlineSupportToolStripMenuItem.PerformClick))
+    End Sub
+
+    <Fact>
+    Public Sub OpenEmailBuildsTheMailtoLink()
+        Dim opened As Boolean
+        Assert.Equal("mailto:a@b.example", HandedOn(Sub() opened = Forms.Form1.OpenEmail("a@b.example")))
+        Assert.True(opened)
+        Assert.Equal("MailTo:a@b.example?body=hi there", HandedOn(Sub() Forms.Form1.OpenEmail("MailTo:a@b.example", "", "hi there")))
+        Assert.Equal("mailto:a@b.example?subject=s&body=hi", HandedOn(Sub() Forms.Form1.OpenEmail("a@b.example", "s", "hi")))
+        Dim path As String = Environment.GetEnvironmentVariable("PATH")
+        Environment.SetEnvironmentVariable("PATH", "")
+        Try
+            Assert.False(Forms.Form1.OpenEmail("a@b.example"))
+        Finally
+            Environment.SetEnvironmentVariable("PATH", path)
+        End Try
+    End Sub
 End Class
