@@ -72,8 +72,8 @@ Namespace Global.System.Management
                     Return result
                 Case "win32_motherboarddevice"
                     obj("Name") = TalroTo.ReadStubFile("sys/class/dmi/id/board_name")
-                    If TalroTo.StubDirectoryExists("sys/bus/pci") Then obj("PrimaryBusType") = "PCI"
-                    If TalroTo.StubDirectoryExists("sys/bus/isa") Then obj("SecondaryBusType") = "ISA"
+                    If IO.Directory.Exists(TalroTo.StubPath("sys/bus/pci")) Then obj("PrimaryBusType") = "PCI"
+                    If IO.Directory.Exists(TalroTo.StubPath("sys/bus/isa")) Then obj("SecondaryBusType") = "ISA"
                 Case "win32_operatingsystem"
                     obj("Name") = Field(Fields(TalroTo.ReadStubFile("etc/os-release"), "="c), "PRETTY_NAME").Trim(""""c)
                     obj("Version") = TalroTo.ReadStubFile("proc/sys/kernel/osrelease")
