@@ -49,7 +49,8 @@ Namespace Global.System.Management
                         Dim processor As New ManagementObject
                         processor("Name") = Field(cpu, "model name")
                         processor("Manufacturer") = Field(cpu, "vendor_id")
-                        If Field(cpu, "cpu MHz") <> "" Then processor("CurrentClockSpeed") = Math.Round(Double.Parse(cpu("cpu MHz"), Globalization.CultureInfo.InvariantCulture)).ToString
+                        Dim megahertz As String = Field(cpu, "cpu MHz")
+                        If megahertz <> "" Then processor("CurrentClockSpeed") = Math.Round(Double.Parse(megahertz, Globalization.CultureInfo.InvariantCulture)).ToString
                         processor("L2CacheSize") = Field(cpu, "cache size").Split(" "c)(0)
                         processor("SocketDesignation") = Field(cpu, "physical id")
                         processor("Version") = "Model " & Field(cpu, "model") & ", Stepping " & Field(cpu, "stepping")

@@ -10,7 +10,8 @@ Friend Module StubFiles
     ''' The file's text without its final line ends, read anew at each call, or "" when it is missing.
     ''' </summary>
     Friend Function ReadStubFile(ByVal relativePath As String) As String
-        If Not IO.File.Exists(StubPath(relativePath)) Then Return ""
-        Return IO.File.ReadAllText(StubPath(relativePath)).TrimEnd(ControlChars.Cr, ControlChars.Lf)
+        Dim path As String = StubPath(relativePath)
+        If Not IO.File.Exists(path) Then Return ""
+        Return IO.File.ReadAllText(path).TrimEnd(ControlChars.Cr, ControlChars.Lf)
     End Function
 End Module
