@@ -84,64 +84,63 @@ Public Class ComputerInfo
         ' instances, the stored values come from the last one. When it returns none, those fields
         ' stay Nothing.
         For Each objMgmt In objUserAccounts.Get
-            ' A WMI property that comes back as Nothing makes ToString throw a
-            ' NullReferenceException. Property names are matched regardless of case, so "name"
-            ' reads Name.
-            m_strUserName = objMgmt("name").ToString
-            m_strUserSID = objMgmt("sid").ToString
+            ' A WMI property that comes back as Nothing is stored as Nothing. Property names are
+            ' matched regardless of case, so "name" reads Name.
+            m_strUserName = objMgmt("name")?.ToString
+            m_strUserSID = objMgmt("sid")?.ToString
         Next
 
         For Each objMgmt In objProcessor.Get
-            m_strAddressWidth = objMgmt("addresswidth").ToString
-            m_strDataWidth = objMgmt("datawidth").ToString
-            m_strCurrentClockSpeed = objMgmt("currentclockspeed").ToString
-            m_strL2CacheSize = objMgmt("l2cachesize").ToString
-            m_strProcessorManufacturer = objMgmt("manufacturer").ToString
-            m_strProcessorName = objMgmt("name").ToString
-            m_strSocketDesignation = objMgmt("socketdesignation").ToString
-            m_strProcessorVersion = objMgmt("version").ToString
+            m_strAddressWidth = objMgmt("addresswidth")?.ToString
+            m_strDataWidth = objMgmt("datawidth")?.ToString
+            m_strCurrentClockSpeed = objMgmt("currentclockspeed")?.ToString
+            m_strL2CacheSize = objMgmt("l2cachesize")?.ToString
+            m_strProcessorManufacturer = objMgmt("manufacturer")?.ToString
+            m_strProcessorName = objMgmt("name")?.ToString
+            m_strSocketDesignation = objMgmt("socketdesignation")?.ToString
+            m_strProcessorVersion = objMgmt("version")?.ToString
         Next
 
         For Each objMgmt In objKeyboard.Get
-            m_strKeyboardName = objMgmt("name").ToString
-            m_strKeyboardFunctions = objMgmt("numberoffunctionkeys").ToString
+            m_strKeyboardName = objMgmt("name")?.ToString
+            m_strKeyboardFunctions = objMgmt("numberoffunctionkeys")?.ToString
         Next
 
         For Each objMgmt In objMotherboard.Get
-            m_MotherboardName = objMgmt("name").ToString
-            m_MotherboardPrimaryBusType = objMgmt("primarybustype").ToString
-            m_MotherboardSecondryBusType = objMgmt("secondarybustype").ToString
+            m_MotherboardName = objMgmt("name")?.ToString
+            m_MotherboardPrimaryBusType = objMgmt("primarybustype")?.ToString
+            m_MotherboardSecondryBusType = objMgmt("secondarybustype")?.ToString
         Next
 
         For Each objMgmt In objOS.Get
-            m_strOSName = objMgmt("name").ToString
-            m_strOSVersion = objMgmt("version").ToString
-            m_strComputerName = objMgmt("csname").ToString
-            m_strWindowsDir = objMgmt("windowsdirectory").ToString
-            m_strBootDevice = objMgmt("bootdevice").ToString
-            m_strEncryptionLevel = objMgmt("encryptionlevel").ToString
-            m_strBuildNumber = objMgmt("buildnumber").ToString
-            m_strBuildType = objMgmt("buildtype").ToString
-            m_strRegisteredUser = objMgmt("registereduser").ToString
-            m_strSerialNumber = objMgmt("serialnumber").ToString
+            m_strOSName = objMgmt("name")?.ToString
+            m_strOSVersion = objMgmt("version")?.ToString
+            m_strComputerName = objMgmt("csname")?.ToString
+            m_strWindowsDir = objMgmt("windowsdirectory")?.ToString
+            m_strBootDevice = objMgmt("bootdevice")?.ToString
+            m_strEncryptionLevel = objMgmt("encryptionlevel")?.ToString
+            m_strBuildNumber = objMgmt("buildnumber")?.ToString
+            m_strBuildType = objMgmt("buildtype")?.ToString
+            m_strRegisteredUser = objMgmt("registereduser")?.ToString
+            m_strSerialNumber = objMgmt("serialnumber")?.ToString
         Next
 
         For Each objMgmt In objCS.Get
-            m_strManufacturer = objMgmt("manufacturer").ToString
-            m_StrModel = objMgmt("model").ToString
-            m_strSystemType = objMgmt("systemtype").ToString
+            m_strManufacturer = objMgmt("manufacturer")?.ToString
+            m_StrModel = objMgmt("model")?.ToString
+            m_strSystemType = objMgmt("systemtype")?.ToString
             ' Total physical memory in bytes, kept as decimal text: 8 GiB is stored as
             ' "8589934592".
-            m_strTPM = objMgmt("totalphysicalmemory").ToString
-            m_strDomain = objMgmt("domain").ToString
+            m_strTPM = objMgmt("totalphysicalmemory")?.ToString
+            m_strDomain = objMgmt("domain")?.ToString
         Next
 
         For Each objMgmt In objBIOS.Get
-            m_strBIOSManufacturer = objMgmt("manufacturer").ToString
-            m_strBIOSVersion = objMgmt("version").ToString
-            m_strBIOSLanguage = objMgmt("currentlanguage").ToString
-            m_strBIOSName = objMgmt("name").ToString
-            m_strBIOSSerialNumber = objMgmt("serialnumber").ToString
+            m_strBIOSManufacturer = objMgmt("manufacturer")?.ToString
+            m_strBIOSVersion = objMgmt("version")?.ToString
+            m_strBIOSLanguage = objMgmt("currentlanguage")?.ToString
+            m_strBIOSName = objMgmt("name")?.ToString
+            m_strBIOSSerialNumber = objMgmt("serialnumber")?.ToString
         Next
 
 
@@ -149,7 +148,7 @@ Public Class ComputerInfo
 
     ''' <summary>
     ''' Declared without an As clause, so this property and every other one returns Object. The
-    ''' value is a String, or Nothing when the query returned no instance.
+    ''' value is a String, or Nothing when the query returned no instance or the property was empty.
     ''' </summary>
     Public ReadOnly Property ComputerName()
         Get

@@ -1,6 +1,7 @@
 ' Stand-in for WMI (System.Management), whose queries Mono doesn't implement: compiled in only off
 ' Windows. It answers the seven Win32 classes that ComputerInfo asks for from the machine's own
-' files under $STUBS_ROOT (default /), read anew at each Get. A property with no file or key is "".
+' files under $STUBS_ROOT (default /), read anew at each Get. A property with no file is ""; one
+' that it never sets is Nothing, as an empty WMI property is.
 Namespace Global.System.Management
     Public Class ManagementObject
         Private ReadOnly Values As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)
@@ -8,7 +9,7 @@ Namespace Global.System.Management
         Default Public Property Item(ByVal propertyName As String) As Object
             Get
                 If Values.ContainsKey(propertyName) Then Return Values(propertyName)
-                Return ""
+                Return Nothing
             End Get
             Set(ByVal value As Object)
                 Values(propertyName) = value

@@ -103,6 +103,9 @@ Public Class ProgramTests
         Assert.StartsWith("Computer Virtual Memory : ", lines.Last())
     End Sub
 
+    ''' <summary>
+    ''' The made BIOS has no language, which WMI gives as Nothing.
+    ''' </summary>
     <Fact>
     Public Sub BiosShowsVendorVersionAndSerial()
         Assert.Equal({"BIOS Manufacturer : Test BIOS Inc.", "BIOS Version : 1.2.3", "BIOS Language : ",
