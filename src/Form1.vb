@@ -238,7 +238,7 @@ Public Class Form1
     ByVal Domain As IntPtr, _
     ByVal ResumeHandle As IntPtr) As Integer
 
-    Public Declare Unicode Function NetApiBufferFree Lib "netapi32.dll" (ByRef buffer As IntPtr) As Long
+    Public Declare Unicode Function NetApiBufferFree Lib "netapi32.dll" (ByVal buffer As IntPtr) As Long
 
     Function GetNetworkComputers() As ArrayList
         Dim ServerInfo100 As _SERVER_INFO_100

@@ -49,10 +49,9 @@ int NetServerEnum(void *servername, int level, void **bufptr, int prefmaxlen, in
     return 0;
 }
 
-/* Form1 passes the address of its pointer (ByRef). */
-long long NetApiBufferFree(void **buffer)
+/* Frees a buffer that NetServerEnum returned. */
+long long NetApiBufferFree(void *buffer)
 {
-    if (*buffer)
-        free(*buffer);
+    free(buffer);
     return 0;
 }
