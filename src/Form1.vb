@@ -4,17 +4,18 @@ Imports System.Runtime.InteropServices
 
 Public Class Form1
     ''' <summary>
-    ''' Evaluated once when the form is constructed. A failure here propagates out of form creation.
+    ''' Evaluated when the form is constructed, and again at each Timer1 tick. A failure here
+    ''' propagates out of form creation.
     ''' </summary>
     Dim SysTime As TimeSpan = SystemUpTime()
     Public Function SystemUpTime() As TimeSpan
         Try
-            Dim upTime As PerformanceCounter
-            upTime = New PerformanceCounter("System", "System Up Time")
-            ' The first NextValue call primes the counter. The second returns the seconds since
-            ' boot.
-            upTime.NextValue()
-            Return TimeSpan.FromSeconds(upTime.NextValue())
+            Using upTime As New PerformanceCounter("System", "System Up Time")
+                ' The first NextValue call primes the counter. The second returns the seconds since
+                ' boot.
+                upTime.NextValue()
+                Return TimeSpan.FromSeconds(upTime.NextValue())
+            End Using
         Catch ex As Exception
             Throw ex
         End Try
@@ -37,7 +38,8 @@ Public Class Form1
         ListBox1.Items.Add("Network Computers")
     End Sub
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
-        Uptime.Label1.Text = SysTime.Hours & ":" & SysTime.Minutes & ":" & SysTime.Seconds
+        SysTime = SystemUpTime()
+        Uptime.Label1.Text = Int(SysTime.TotalHours) & ":" & SysTime.Minutes & ":" & SysTime.Seconds
     End Sub
 
     Private Sub ListBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListBox1.SelectedIndexChanged

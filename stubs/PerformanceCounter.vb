@@ -2,6 +2,8 @@
 ' compiled in only off Windows. It answers the one counter Form1 reads, System Up Time, with the
 ' seconds since boot from $STUBS_ROOT/proc/uptime.
 Public Class PerformanceCounter
+    Inherits ComponentModel.Component
+
     Public Sub New(ByVal categoryName As String, ByVal counterName As String)
     End Sub
 

@@ -54,6 +54,13 @@ Public Class ProgramTests
         Assert.True(Forms.Form1.Timer1.Enabled)
         WaitFor(Function() Forms.Uptime.Label1.Text <> "")
         Assert.Equal("1:2:3", Forms.Uptime.Label1.Text)
+        ' A day later, read anew, with the hours past 24.
+        Dim later As String = Path.Combine(Path.GetTempPath(), "talroto-later")
+        Directory.CreateDirectory(Path.Combine(later, "proc"))
+        File.WriteAllText(Path.Combine(later, "proc", "uptime"), "93723.5 12.0")
+        Environment.SetEnvironmentVariable("STUBS_ROOT", later)
+        WaitFor(Function() Forms.Uptime.Label1.Text <> "1:2:3")
+        Assert.Equal("26:2:3", Forms.Uptime.Label1.Text)
         Forms.Uptime.Hide()
     End Sub
 
