@@ -44,7 +44,7 @@ Public Class ComputerInfo
     Dim m_strOSName As String
     Dim m_strOSVersion As String
     Dim m_strSystemType As String
-    Dim m_strTPM As String
+    Dim m_strTotalPhysicalMemory As String
     Dim m_strEncryptionLevel As String
     Dim m_strBIOSManufacturer As String
     Dim m_strWindowsDir As String
@@ -131,7 +131,7 @@ Public Class ComputerInfo
             m_strSystemType = objMgmt("systemtype")?.ToString
             ' Total physical memory in bytes, kept as decimal text: 8 GiB is stored as
             ' "8589934592".
-            m_strTPM = objMgmt("totalphysicalmemory")?.ToString
+            m_strTotalPhysicalMemory = objMgmt("totalphysicalmemory")?.ToString
             m_strDomain = objMgmt("domain")?.ToString
         Next
 
@@ -196,7 +196,7 @@ Public Class ComputerInfo
 
     Public ReadOnly Property TotalPhysicalMemory()
         Get
-            Return m_strTPM
+            Return m_strTotalPhysicalMemory
         End Get
     End Property
 
